@@ -3,7 +3,7 @@ Public Class AssemblyInfo
     ''' <summary>The assembly title, "Dodt Detector Control".</summary>
     Public ReadOnly Property Title As String
         Get
-            Return New ApplicationServices.AssemblyInfo(GetType(AssemblyInfo).Assembly).Title
+            Return My.Application.Info.Title
         End Get
     End Property
 End Class
