@@ -20,7 +20,7 @@ Public Class clsDodtDetector
 
     Public Sub Open_USB_Device_By_Description(ByVal strDescription As String)
         FT_Status = ftdi.OpenByDescription(strDescription)
-        If FT_Status = 0 Then
+        If FT_Status = FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
             FT_Status = ftdi.SetBitMode(OutputMask, FTD2XX_NET.FTDI.FT_BIT_MODES.FT_BIT_MODE_ASYNC_BITBANG)
         End If
     End Sub
@@ -73,7 +73,7 @@ Public Class clsDodtDetector
         Dim written As UInteger
         bytOutput = CByte(value)
         FT_Status = ftdi.Write(New Byte() {bytOutput}, 1, written)
-        If FT_Status <> 0 Then
+        If FT_Status <> FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
             frm.Invoke(New frmMain.Invoker2(AddressOf frm.DelegateUpdateStatusListBox), 0, strCommand)
             frm.Invoke(New frmMain.Invoker2(AddressOf frm.DelegateUpdateStatusListBox), 1, "FAIL")
         End If

@@ -169,7 +169,7 @@ Public Class frmMain
                     tmrDigitalInputs.Enabled = False
                     clsDD.Close_USB_Device()
                     Call UpdateStatusListBox(0, "Disconnect")
-                    If clsDD.FT_Status = 0 Then
+                    If clsDD.FT_Status = FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
                         Call UpdateStatusListBox(1, "PASS")
                         btnDeviceConnection.ButtonText = "Connect"
                         Call ChangeButtonColor("OFF", btnDeviceConnection)
@@ -179,9 +179,9 @@ Public Class frmMain
                 Case Is = 1  ' connect
                     clsDD.Open_USB_Device_By_Description(strDeviceDescription)
                     Call UpdateStatusListBox(0, "Connect")
-                    ' FT_Status 0 means the last device call succeeded. Each step exits on its
+                    ' FT_OK means the last device call succeeded. Each step exits on its
                     ' first failure, so later steps never run and polling stays off.
-                    If clsDD.FT_Status = 0 Then
+                    If clsDD.FT_Status = FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
                         Call UpdateStatusListBox(1, "PASS")
                         ' The button text changes as soon as the open succeeds, so if a later step
                         ' fails it still reads "Disconnect".
@@ -195,7 +195,7 @@ Public Class frmMain
                     ' reset usb
                     clsDD.Reset_USB_Device()
                     Call UpdateStatusListBox(0, "Reset")
-                    If clsDD.FT_Status = 0 Then
+                    If clsDD.FT_Status = FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
                         Call UpdateStatusListBox(1, "PASS")
                     Else
                         Call UpdateStatusListBox(1, "FAIL")
@@ -205,7 +205,7 @@ Public Class frmMain
                     ' purge input buffer
                     clsDD.Purge_USB_Device_In()
                     Call UpdateStatusListBox(0, "Input purge")
-                    If clsDD.FT_Status = 0 Then
+                    If clsDD.FT_Status = FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
                         Call UpdateStatusListBox(1, "PASS")
                     Else
                         Call UpdateStatusListBox(1, "FAIL")
@@ -214,7 +214,7 @@ Public Class frmMain
                     ' purge output buffer
                     clsDD.Purge_USB_Device_Out()
                     Call UpdateStatusListBox(0, "Output purge")
-                    If clsDD.FT_Status = 0 Then
+                    If clsDD.FT_Status = FTD2XX_NET.FTDI.FT_STATUS.FT_OK Then
                         Call UpdateStatusListBox(1, "PASS")
                     Else
                         Call UpdateStatusListBox(1, "FAIL")
