@@ -120,8 +120,8 @@ Public Class frmMain
             bytTemp = clsDD.GetPortState
             ' Each mask keeps one input bit. A port state of 3 gives 1 and 2, a state of 0 gives 0
             ' and 0.
-            bytSendData(0) = CByte((bytTemp) And &H1)
-            bytSendData(1) = CByte((bytTemp) And &H2)
+            bytSendData(0) = CByte(bytTemp And &H1)
+            bytSendData(1) = CByte(bytTemp And &H2)
 
             Return
         Catch ex As Exception
