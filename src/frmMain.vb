@@ -243,7 +243,6 @@ Public Class frmMain
     End Function
     Public Sub UpdateStatusListBox(ByVal mode As Integer, ByVal strText As String)
         Dim strList As String
-        Dim iLength As Integer
         Dim iPad As Integer
 
         Try
@@ -256,9 +255,8 @@ Public Class frmMain
                     Me.lstStatus.SelectedIndex = Me.lstStatus.Items.Count - 1
 
                 Case Is = 1  ' update current item
-                    ' get length of current item
+                    ' get current item
                     strList = lstStatus.SelectedItem.ToString
-                    iLength = lstStatus.SelectedItem.ToString.Length
 
                     ' add padding to pass/fail results
                     iPad = 26  ' 26 + 5 = 31
